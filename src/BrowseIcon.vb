@@ -5,7 +5,7 @@ Public Class BrowseIcon
             IL.Images.Clear()
             LV.Items.Clear()
             If existicon(TB.Text) Then
-                Dim i, reI As Integer
+                Dim i As Integer, reI As IntPtr
                 ' Extracts one large icon per pass until none comes back at index i. Each image is
                 ' keyed by its index as text, so the list was cleared first.
                 While EI(TB.Text, i, reI, 0, 1) > 0

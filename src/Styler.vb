@@ -64,7 +64,7 @@ Public Class Styler
     ''' </summary>
     Public Sub loadlvshell()
         Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
-        Dim index, handle As Integer
+        Dim index As Integer, handle As IntPtr
         If reg Is Nothing Then
             ' Enumeration stops at the first index for which EI returns 0 or less.
             While EI("Shell32.dll", index, handle, 0, 1) > 0

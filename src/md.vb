@@ -7,9 +7,9 @@ Module MD
     Public dficon As Icon
     Public sysdir As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
     ''' <summary>
-    ''' Parent of the system folder, e.g. C:\Windows\System32 gives C:\Windows.
+    ''' The Windows folder, e.g. C:\Windows, the parent of the system folder.
     ''' </summary>
-    Public windir As String = sysdir.Remove(sysdir.LastIndexOf("\"))
+    Public windir As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
     Public xd As String = vbCrLf, language As String
 
     ''' <summary>
@@ -17,7 +17,7 @@ Module MD
     ''' handle comes back.
     ''' </summary>
     Public Function geticon(ByVal path As String) As Icon
-        Dim IconIndex As Integer, iconHandle As Integer
+        Dim IconIndex As Integer, iconHandle As IntPtr
         Dim File As String
         If path.Contains(",") Then
             File = path.Substring(0, path.IndexOf(","))
@@ -27,9 +27,8 @@ Module MD
             IconIndex = 0
         End If
         EI(File, IconIndex, iconHandle, 0, 1)
-        If iconHandle > 0 Then
-            Dim test As New System.IntPtr(iconHandle)
-            Return Icon.FromHandle(test)
+        If iconHandle <> IntPtr.Zero Then
+            Return Icon.FromHandle(iconHandle)
         Else
             Return dficon
         End If
@@ -247,7 +246,7 @@ Module MD
     ''' <param name="phiconSmall">Pointer to an array of icon handles that receives handles to the small icons extracted from the file. If this member is NULL, no small icons are extracted from the file.</param>
     ''' <param name="nicons">Number of icons to be extracted from the file.</param>
     ''' <returns>If the file is not an executable (.exe or .dll) file, the return value is one. If the file is an executable file, the return value is the number of icons extracted. If an error occurs, the return value is GDI_ERROR  (0xFFFFFFFF). Possible errors include the file not being found or not containing icon resources.</returns>
-    Public Declare Ansi Function EI Lib "shell32.dll" Alias "ExtractIconEx" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As Integer, ByRef phiconSmall As Integer, ByVal nicons As Integer) As Integer
+    Public Declare Ansi Function EI Lib "shell32.dll" Alias "ExtractIconEx" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nicons As Integer) As Integer
 #End Region
 
 #Region "SendMessage"
