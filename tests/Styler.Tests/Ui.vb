@@ -1,3 +1,6 @@
+' WinForms on Mono takes one form-driving test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Drives the program's main form as a user would, in the registry store that the test command
 ''' points the run at.
@@ -33,5 +36,44 @@ Module Ui
             node = node.Nodes.Cast(Of TreeNode)().First(Function(child) child.Text = name)
         Next
         form.ET.SelectedNode = node
+    End Sub
+End Module
+
+''' <summary>
+''' Answers modal dialogs from a timer, as a user's hand would while the dialog waits.
+''' </summary>
+Module Dialogs
+    ''' <summary>
+    ''' Runs open, and answer on the modal dialog that it opens. What answer throws closes the
+    ''' dialog and is thrown again once open returns.
+    ''' </summary>
+    Public Sub AnswerDialog(ByVal open As Action, ByVal answer As Action(Of Form))
+        Dim before As Form() = Application.OpenForms.Cast(Of Form)().ToArray()
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not before.Contains(f))
+                If dialog Is Nothing Then Return
+                timer.Stop()
+                Try
+                    answer(dialog)
+                Catch ex As Exception
+                    failure = ex
+                    dialog.Close()
+                End Try
+            End Sub
+        timer.Start()
+        open()
+        timer.Dispose()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Types a file's path into a file dialog and opens it.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal dialog As Form, ByVal file As String)
+        dialog.ActiveControl.Text = file
+        dialog.AcceptButton.PerformClick()
     End Sub
 End Module
