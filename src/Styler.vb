@@ -287,12 +287,12 @@ ngulac:
 #End Region
 #Region "Loadlv2"
     ''' <summary>
-    ''' Opens Shell Icons read-only. If the key is absent, reg is Nothing and GetValue throws, which
-    ''' Load catches. Example: int(2)=29 with no value set gives "shell32.dll,29".
+    ''' Opens Shell Icons, creating the key when it is absent, as it is on a fresh Windows. Example:
+    ''' int(2)=29 with no value set gives "shell32.dll,29".
     ''' </summary>
     Private Sub loadlv2()
         Dim s As String
-        Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
+        Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
         Dim i As Integer = 0
         Do
             s = reg.GetValue(int(i), "")

@@ -135,7 +135,7 @@ Module MD
     ''' shell reload its icons. The setting is left as it was found.
     ''' </summary>
     Public Sub rebuidIcon()
-        Dim rg As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\\Desktop\\WindowMetrics", True)
+        Dim rg As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics", True)
         Dim x As String = rg.GetValue("Shell Icon Size")
         Dim i As Integer = 0
         Application.DoEvents()

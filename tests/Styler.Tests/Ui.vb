@@ -18,6 +18,13 @@ Module Ui
         Return form
     End Function
 
+    ''' <summary>
+    ''' Clicks a link label's link; LinkLabel has no PerformClick.
+    ''' </summary>
+    Public Sub ClickLink(ByVal link As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+    End Sub
+
     Public Function NewFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "styler-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
