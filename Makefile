@@ -1,13 +1,17 @@
 # Builds the program and its stand-ins, starts it, and runs its tests; README.md tells how.
 NATIVE := $(CURDIR)/stubs/native
+EXPLORER := $(CURDIR)/stubs/explorer/bin/Debug/net48
 export MONO_IOMAP := all
 export LD_LIBRARY_PATH := $(NATIVE)
+export PATH := $(EXPLORER):$(PATH)
 
 .PHONY: build run test
 
 build:
 	gcc -shared -fPIC -O2 -Wall -o $(NATIVE)/libshell32.so $(NATIVE)/shell32.c -l:libgdiplus.so.0
 	gcc -shared -fPIC -O2 -Wall -o $(NATIVE)/libuser32.so $(NATIVE)/user32.c
+	dotnet build stubs/explorer -nologo -v quiet
+	chmod +x $(EXPLORER)/explorer.exe
 	dotnet build tests/Styler.Tests -nologo -v quiet
 
 # The registry store under .run/ outlives a run; the stand-in registry fills in what it lacks.

@@ -1,29 +1,76 @@
-Imports Microsoft.Win32
-
 Public Class Shell32Tests
-    Const ShellIcons As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons"
+    Private ReadOnly redIcon As String = Path.Combine(DataFolder, "red.ico")
+
+    Private Function OpenShellTab() As Global.Styler.Styler
+        Dim form = OpenStyler()
+        form.TC1.SelectedTab = form.TPshell
+        Return form
+    End Function
 
     <Fact>
     Public Sub SelectingOnEitherSideSelectsTheSameIndexAndShowsTheReplacement()
-        Dim icon As String = Path.Combine(DataFolder, "red.ico")
-        Registry.LocalMachine.CreateSubKey(ShellIcons).SetValue("5", icon)
-        Dim form = OpenStyler()
+        ShellIcons().SetValue("5", redIcon)
+        Dim form = OpenShellTab()
         Try
-            form.TC1.SelectedTab = form.TPshell
             Assert.Equal(37, form.LVshell2.Items.Count)
-            Assert.Equal(icon, form.LVshell2.Items(5).SubItems(1).Text)
+            Assert.Equal(redIcon, form.LVshell2.Items(5).SubItems(1).Text)
             Assert.Equal("", form.LVshell2.Items(4).SubItems(1).Text)
 
             form.LVshell1.Items(5).Selected = True
             Assert.True(form.LVshell2.Items(5).Selected)
-            Assert.Equal(icon, form.TBshell1.Text)
+            Assert.Equal(redIcon, form.TBshell1.Text)
 
             form.LVshell2.Items(4).Selected = True
             Assert.True(form.LVshell1.Items(4).Selected)
             Assert.Equal("", form.TBshell1.Text)
         Finally
             form.Close()
-            Registry.LocalMachine.CreateSubKey(ShellIcons).DeleteValue("5", False)
+            ShellIcons().DeleteValue("5", False)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APathReplacesOneIconAndAnEmptyPathOrDefaultRemovesIt()
+        Dim form = OpenShellTab()
+        Try
+            Dim item As ListViewItem = form.LVshell2.Items(3)
+            item.Selected = True
+            form.TBshell2.Text = redIcon
+            form.Butshellok.PerformClick()
+            Assert.Equal(redIcon, ShellIcons().GetValue("3"))
+            Assert.Equal(redIcon, item.SubItems(1).Text)
+            Assert.Equal("3", item.ImageKey)
+            Assert.True(form.ILshell2.Images.ContainsKey("3"))
+
+            form.TBshell2.Text = ""
+            form.Butshellok.PerformClick()
+            Assert.Null(ShellIcons().GetValue("3"))
+            Assert.Equal("", item.SubItems(1).Text)
+            Assert.False(form.ILshell2.Images.ContainsKey("3"))
+
+            form.TBshell2.Text = redIcon
+            form.Butshellok.PerformClick()
+            form.Butshelldel.PerformClick()
+            Assert.Null(ShellIcons().GetValue("3"))
+            Assert.Equal("", item.SubItems(1).Text)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResetAllRemovesEveryShellIconsValue()
+        ShellIcons().SetValue("3", redIcon)
+        ShellIcons().SetValue("40", redIcon)
+        Dim form = OpenShellTab()
+        Try
+            Assert.Equal(redIcon, form.LVshell2.Items(3).SubItems(1).Text)
+            ClickLink(form.LLbshelldf)
+            Assert.Empty(ShellIcons().GetValueNames())
+            Assert.All(form.LVshell2.Items.Cast(Of ListViewItem)(), Sub(item) Assert.Equal("", item.SubItems(1).Text))
+            Assert.Equal(0, form.ILshell2.Images.Count)
+        Finally
+            form.Close()
         End Try
     End Sub
 End Class

@@ -3,7 +3,6 @@ Imports Microsoft.Win32
 Public Class SystemIconsTests
     Const Classes As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Classes\CLSID\"
     Const UserClasses As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\CLSID\"
-    Const ShellIcons As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons"
     Const RecycleBin As String = "{645FF040-5081-101B-9F08-00AA002F954E}"
 
     Private ReadOnly redIcon As String = Path.Combine(DataFolder, "red.ico")
@@ -13,10 +12,6 @@ Public Class SystemIconsTests
         form.TC1.SelectedTab = form.TPsystem
         form.TC2.SelectedIndex = page
         Return form
-    End Function
-
-    Private Shared Function ShellIcon(ByVal name As String) As Object
-        Return Registry.LocalMachine.CreateSubKey(ShellIcons).GetValue(name)
     End Function
 
     <Fact>
@@ -92,7 +87,7 @@ Public Class SystemIconsTests
             Assert.Equal("shell32.dll,29", form.TBsysicon.Text)
             form.TBsysicon.Text = redIcon
             form.Butsysiconok.PerformClick()
-            Assert.Equal(redIcon, ShellIcon("29"))
+            Assert.Equal(redIcon, ShellIcons().GetValue("29"))
             Assert.Equal(redIcon, arrow.ImageKey)
 
             form.LV3.Focus()
@@ -111,7 +106,7 @@ Public Class SystemIconsTests
             arrow.Selected = True
             form.TBsysicon.Text = ""
             form.Butsysiconok.PerformClick()
-            Assert.Null(ShellIcon("29"))
+            Assert.Null(ShellIcons().GetValue("29"))
             Assert.Equal("shell32.dll,29", arrow.ImageKey)
         Finally
             form.Close()
@@ -121,7 +116,7 @@ Public Class SystemIconsTests
     <Fact>
     Public Sub ResetAllBringsEveryItemBackAndLeavesTheTab()
         Registry.SetValue(UserClasses & "{2559a1f0-21d7-11d4-bdaf-00c04f60b9f0}\DefaultIcon", "", redIcon)
-        Registry.LocalMachine.CreateSubKey(ShellIcons).SetValue("3", redIcon)
+        ShellIcons().SetValue("3", redIcon)
         Registry.SetValue(UserClasses & RecycleBin & "\DefaultIcon", "Empty", redIcon)
         Dim form = OpenSystemTab(1)
         Try
@@ -130,7 +125,7 @@ Public Class SystemIconsTests
             Assert.Equal(1, form.TC2.SelectedIndex)
             Assert.Equal("shell32.dll,-23", form.LV1.Items(4).ImageKey)
             Assert.Null(Registry.GetValue(UserClasses & "{2559a1f0-21d7-11d4-bdaf-00c04f60b9f0}\DefaultIcon", "", Nothing))
-            Assert.Null(ShellIcon("3"))
+            Assert.Null(ShellIcons().GetValue("3"))
             Assert.Equal("shell32.dll,3", form.LV2.Items(4).ImageKey)
             Assert.Equal("shell32.dll,31", Registry.GetValue(UserClasses & RecycleBin & "\DefaultIcon", "Empty", Nothing))
         Finally

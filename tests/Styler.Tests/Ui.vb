@@ -18,11 +18,19 @@ Module Ui
         Return form
     End Function
 
+    Public Function ShellIcons() As Microsoft.Win32.RegistryKey
+        Return Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
+    End Function
+
     ''' <summary>
-    ''' Clicks a link label's link; LinkLabel has no PerformClick.
+    ''' Raises a control's protected event method, where the control has no PerformClick.
     ''' </summary>
+    Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
     Public Sub ClickLink(ByVal link As LinkLabel)
-        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
     End Sub
 
     Public Function NewFolder() As String
@@ -75,6 +83,13 @@ Module Dialogs
         timer.Dispose()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+
+    ''' <summary>
+    ''' A dialog's controls, nested ones included.
+    ''' </summary>
+    Public Function FindControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(FindControls(child)))
+    End Function
 
     ''' <summary>
     ''' Types a file's path into a file dialog and opens it.
