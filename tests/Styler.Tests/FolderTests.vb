@@ -144,7 +144,7 @@ Public Class FolderTests
             Dim shown As String = Nothing
             AnswerDialog(Sub() form.Buthelp.PerformClick(),
                          Sub(box)
-                             shown = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                             shown = MessageText(box)
                              box.AcceptButton.PerformClick()
                          End Sub)
             Assert.Equal("Để thấy được sự thay đổi biểu tượng ổ đĩa , bạn cần Start services 'Shell Hardware Detection'" & vbCrLf &

@@ -1,6 +1,3 @@
-' WinForms on Mono takes one form-driving test at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Drives the program's main form as a user would, in the registry store that the test command
 ''' points the run at.
@@ -89,6 +86,13 @@ Module Dialogs
     ''' </summary>
     Public Function FindControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(FindControls(child)))
+    End Function
+
+    ''' <summary>
+    ''' The text that a message box shows.
+    ''' </summary>
+    Public Function MessageText(ByVal box As Form) As String
+        Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
     End Function
 
     ''' <summary>
