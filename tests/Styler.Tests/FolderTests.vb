@@ -141,14 +141,8 @@ Public Class FolderTests
     Public Sub HelpShowsTheHelpText()
         Dim form = OpenStyler()
         Try
-            Dim shown As String = Nothing
-            AnswerDialog(Sub() form.Buthelp.PerformClick(),
-                         Sub(box)
-                             shown = MessageText(box)
-                             box.AcceptButton.PerformClick()
-                         End Sub)
             Assert.Equal("Để thấy được sự thay đổi biểu tượng ổ đĩa , bạn cần Start services 'Shell Hardware Detection'" & vbCrLf &
-                         "Nếu Icon không hiện đúng , bạn cần Rebuild Icon Cache", shown)
+                         "Nếu Icon không hiện đúng , bạn cần Rebuild Icon Cache", ReadMessage(Sub() form.Buthelp.PerformClick()))
         Finally
             form.Close()
         End Try

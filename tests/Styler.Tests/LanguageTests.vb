@@ -18,18 +18,13 @@ Public Class LanguageTests
     End Function
 
     ''' <summary>
-    ''' Opens the main form with the Language value set to name, answering the message that Load
-    ''' may show; message is Nothing when it shows none.
+    ''' Opens the main form with the Language value set to name; message is the text of the message
+    ''' box that Load shows, Nothing when it shows none.
     ''' </summary>
     Private Shared Function OpenInLanguage(ByVal name As String, ByRef message As String) As Global.Styler.Styler
         Registry.SetValue(LanguageKey(), "Language", name)
-        Dim form As Global.Styler.Styler = Nothing, shown As String = Nothing
-        AnswerDialog(Sub() form = OpenStyler(),
-                     Sub(box)
-                         shown = MessageText(box)
-                         box.AcceptButton.PerformClick()
-                     End Sub)
-        message = shown
+        Dim form As Global.Styler.Styler = Nothing
+        message = ReadMessage(Sub() form = OpenStyler())
         Return form
     End Function
 
@@ -44,13 +39,8 @@ Public Class LanguageTests
             Assert.Equal({"Name", "Save", "Delete", "Default", "Browse", "OK"}, {form.Lbsysname.Text, form.Butsave.Text, form.Butdel.Text, form.Butsysnamert.Text, form.Buticonsl.Text, form.Butshellok.Text})
             Assert.Equal("Reset all to the Windows defaults", form.LLbshelldf.Text)
             Assert.StartsWith("Image files (", form.OFD.Filter)
-            AnswerDialog(Sub() form.Buthelp.PerformClick(),
-                         Sub(box)
-                             message = MessageText(box)
-                             box.AcceptButton.PerformClick()
-                         End Sub)
             Assert.Equal("To see a drive's icon change, start the service 'Shell Hardware Detection'" & vbCrLf &
-                         "If icons do not show correctly, rebuild the icon cache", message)
+                         "If icons do not show correctly, rebuild the icon cache", ReadMessage(Sub() form.Buthelp.PerformClick()))
         Finally
             form.Close()
             Registry.SetValue(LanguageKey(), "Language", "Việt Nam")

@@ -89,10 +89,16 @@ Module Dialogs
     End Function
 
     ''' <summary>
-    ''' The text that a message box shows.
+    ''' Runs open and reads the message box that it shows, then answers OK; Nothing when none shows.
     ''' </summary>
-    Public Function MessageText(ByVal box As Form) As String
-        Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+    Public Function ReadMessage(ByVal open As Action) As String
+        Dim shown As String = Nothing
+        AnswerDialog(open,
+                     Sub(box)
+                         shown = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                         box.AcceptButton.PerformClick()
+                     End Sub)
+        Return shown
     End Function
 
     ''' <summary>
