@@ -38,23 +38,23 @@ Public Class Styler
         loadlist()
         Try
             loadlv1()
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Try
             loadlv2()
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Try
             loadlv3()
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Try
             loadlvshell()
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -96,8 +96,8 @@ Public Class Styler
     ''' at the end and ToUpper throws; Load shows that message.
     ''' </summary>
     Public Sub loadlanguage()
-        Dim read As StreamReader
-        read = IO.File.OpenText(My.Application.Info.DirectoryPath + "\Language\" + language + ".txt")
+        Dim read As StringReader
+        read = New StringReader(IO.File.ReadAllText(My.Application.Info.DirectoryPath + "\Language\" + language + ".txt"))
 ngulac:
         If read.ReadLine().ToUpper = "[STYLER]" Then
             read.ReadLine()
@@ -263,9 +263,8 @@ ngulac:
         Next
         Dim ico, string1 As String, index As Integer
         For Each i In l(0)
-            ' A CLSID absent from HKCR makes OpenSubKey return Nothing. This throws and stops
-            ' loading of the remaining items; Load swallows the error.
-            string1 = classesroot.OpenSubKey(i).GetValue("")
+            ' A CLSID absent from HKCR makes OpenSubKey return Nothing, and so the name.
+            string1 = classesroot.OpenSubKey(i)?.GetValue("")
             ' Registry values that are missing come back as Nothing, and VB's = treats Nothing as
             ' equal to "", so both cases fall back to the built-in name.
             If string1 = "" Then string1 = l(2)(index)
@@ -295,6 +294,7 @@ ngulac:
         Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
         Dim i As Integer = 0
         Do
+            ILlarge.Images.Add("shell32.dll," + CStr(int(i)), geticon("shell32.dll," + CStr(int(i))))
             s = reg.GetValue(int(i), "")
             If s = "" Then s = "shell32.dll," + CStr(int(i))
             ILlarge.Images.Add(s, geticon(s))
@@ -406,8 +406,9 @@ ngulac:
             Else
                 If LV2.SelectedItems.Count > 0 Then
                     Dim index As Integer = LV2.SelectedItems(0).Index
-                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons", True)
+                    Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
                     reg.DeleteValue(int(index), False)
+                    reg.Close()
                     TBsysicon.Text = "shell32.dll," + CStr(int(index))
                     listshellicon(index) = TBsysicon.Text
                     LV2.SelectedItems(0).ImageKey = TBsysicon.Text
@@ -438,8 +439,9 @@ ngulac:
             Else
                 If LV2.SelectedItems.Count > 0 Then
                     Dim index As Integer = LV2.SelectedItems(0).Index
-                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons", True)
+                    Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
                     reg.SetValue(int(index), TBsysicon.Text)
+                    reg.Close()
                     LV2.SelectedItems(0).ImageKey = TBsysicon.Text
                     listshellicon(index) = TBsysicon.Text
                 End If
@@ -451,6 +453,7 @@ ngulac:
                 End If
             End If
         End If
+        classesroot.Close()
     End Sub
     Private Sub LV1_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles LV1.ItemSelectionChanged
         TBsysicon.Text = l(3)(e.ItemIndex)
@@ -545,10 +548,10 @@ ngulac:
         File.WriteAllLines(filedesktop, wenhoai, System.Text.Encoding.Unicode)
         File.SetAttributes(filedesktop, FileAttributes.Hidden)
         Try
-            ' Explorer only reads desktop.ini in a folder marked read-only or system.
-            ' SetAttributes replaces all of the folder's attributes, and failure is ignored. Drive
-            ' roots (length 3) are skipped.
-            If path.Length > 3 Then File.SetAttributes(ET.SelectedItem.Path, FileAttributes.System)
+            ' Explorer only reads desktop.ini in a folder marked read-only or system. System is
+            ' added to the folder's attributes, and failure is ignored. Drive roots (length 3) are
+            ' skipped.
+            If path.Length > 3 Then File.SetAttributes(ET.SelectedItem.Path, File.GetAttributes(ET.SelectedItem.Path) Or FileAttributes.System)
         Catch
 
         End Try
@@ -613,9 +616,9 @@ ngulac:
         TBtip.Text = findtip(desktopini)
         TBbg.Text = findimage(desktopini)
         PBcolor.BackColor = getcolor(findcolor(desktopini))
+        ' Image.FromFile keeps the file locked until the image is disposed.
+        If PB.Image IsNot Nothing Then PB.Image.Dispose()
         If System.IO.File.Exists(TBbg.Text) Then
-            ' Image.FromFile keeps the file locked until the image is disposed.
-            If PB.Image IsNot Nothing Then PB.Image.Dispose()
             PB.Image = System.Drawing.Image.FromFile(TBbg.Text)
         Else
             PB.Image = Nothing

@@ -54,7 +54,7 @@ Module MD
     ''' </summary>
     Public Function loadgeneralword() As String()
         Dim result As New List(Of String)
-        Dim file As StreamReader = IO.File.OpenText(My.Application.Info.DirectoryPath & "\Language\" & language & ".txt")
+        Dim file As New StringReader(IO.File.ReadAllText(My.Application.Info.DirectoryPath & "\Language\" & language & ".txt"))
         While file.ReadLine.ToUpper <> "[GENERAL]"
         End While
         file.ReadLine()
@@ -144,6 +144,7 @@ Module MD
         SendMessage(&HFFFF, &H1A, 0, i)
         rg.SetValue("Shell Icon Size", x)
         SendMessage(&HFFFF, &H1A, 0, i)
+        rg.Close()
     End Sub
 
     ''' <summary>
@@ -165,8 +166,10 @@ Module MD
         Dim index As Integer = key.IndexOf("\")
         Dim path As String = key.Substring(0, index), subpath As String = key.Substring(index + 1)
         Try
-            Dim ke As RegistryKey = Registry.LocalMachine.OpenSubKey(subpath, True)
+            Dim hive As RegistryKey = Array.Find({Registry.ClassesRoot, Registry.CurrentUser, Registry.LocalMachine, Registry.Users, Registry.CurrentConfig}, Function(k) k.Name = path)
+            Dim ke As RegistryKey = hive.OpenSubKey(subpath, True)
             ke.DeleteValue(name, False)
+            ke.Close()
         Catch
         End Try
     End Sub

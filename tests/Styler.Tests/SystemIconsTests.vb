@@ -4,6 +4,8 @@ Public Class SystemIconsTests
     Const Classes As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Classes\CLSID\"
     Const UserClasses As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\CLSID\"
     Const RecycleBin As String = "{645FF040-5081-101B-9F08-00AA002F954E}"
+    Const Unregistered As String = "{2559a1f2-21d7-11d4-bdaf-00c04f60b9f0}"
+    Const ShellIconsKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons"
 
     Private ReadOnly redIcon As String = Path.Combine(DataFolder, "red.ico")
 
@@ -17,7 +19,10 @@ Public Class SystemIconsTests
     <Fact>
     Public Sub TabOneListsTheSystemItemsAndShowsTheSelectedOnesIconAndName()
         Registry.SetValue(Classes & "{21EC2020-3AEA-1069-A2DD-08002B30309D}", "LocalizedString", "Settings")
-        Dim form = OpenSystemTab(0)
+        ' A class that is not registered still gets its item, under its built-in name.
+        Registry.ClassesRoot.DeleteSubKeyTree("CLSID\" & Unregistered)
+        Dim form As Global.Styler.Styler = Nothing
+        Assert.Null(ReadMessage(Sub() form = OpenSystemTab(0)))
         Try
             Assert.Equal({"Taskbar and Start Menu", "My Network Places", "Control Panel", "Printers and Faxes", "Search", "Help and Support",
                           "Windows Security", "Run...", "Recycle Bin", "Folder Options"}, form.LV1.Items.Cast(Of ListViewItem)().Select(Function(item) item.Text))
@@ -27,6 +32,7 @@ Public Class SystemIconsTests
         Finally
             form.Close()
             Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\CLSID\{21EC2020-3AEA-1069-A2DD-08002B30309D}", True).DeleteValue("LocalizedString")
+            Registry.ClassesRoot.CreateSubKey("CLSID\" & Unregistered).SetValue("", "Windows Security")
         End Try
     End Sub
 
@@ -68,6 +74,14 @@ Public Class SystemIconsTests
             Assert.Equal("Taskbar and Start Menu", Registry.GetValue(key, "LocalizedString", Nothing))
             Assert.Null(Registry.GetValue(key, "-LocalizedString", Nothing))
 
+            ' A key under another hive loses its value there, and the machine's copy stays.
+            Dim userKey As String = "HKEY_CURRENT_USER\Software\Classes\CLSID\{0DF44EAA-FF21-4412-828E-260A8728E7F1}"
+            Registry.SetValue(userKey, "-LocalizedString", "Taskbar")
+            Registry.SetValue(key, "-LocalizedString", "Taskbar")
+            Global.Styler.MD.delvalue(userKey, "-LocalizedString")
+            Assert.Null(Registry.GetValue(userKey, "-LocalizedString", Nothing))
+            Assert.Equal("Taskbar", Registry.GetValue(key, "-LocalizedString", Nothing))
+
             form.TC2.SelectedIndex = 1
             Assert.False(form.Psysname.Enabled)
             form.TC2.SelectedIndex = 0
@@ -85,6 +99,8 @@ Public Class SystemIconsTests
             form.LV2.Focus()
             arrow.Selected = True
             Assert.Equal("shell32.dll,29", form.TBsysicon.Text)
+            ' The Shell Icons key may be gone by the time a change is made; it is made again.
+            Registry.LocalMachine.DeleteSubKeyTree(ShellIconsKey)
             form.TBsysicon.Text = redIcon
             form.Butsysiconok.PerformClick()
             Assert.Equal(redIcon, ShellIcons().GetValue("29"))
@@ -104,6 +120,7 @@ Public Class SystemIconsTests
             form.LV2.Focus()
             Assert.Equal(0, form.LV3.SelectedItems.Count)
             arrow.Selected = True
+            Registry.LocalMachine.DeleteSubKeyTree(ShellIconsKey)
             form.TBsysicon.Text = ""
             form.Butsysiconok.PerformClick()
             Assert.Null(ShellIcons().GetValue("29"))
