@@ -263,7 +263,7 @@ ngulac:
         Next
         Dim ico, string1 As String, index As Integer
         For Each i In l(0)
-            ' A CLSID absent from HKCR makes OpenSubKey return Nothing, and so the name.
+            ' A CLSID absent from HKCR makes OpenSubKey return Nothing; the name is then Nothing too.
             string1 = classesroot.OpenSubKey(i)?.GetValue("")
             ' Registry values that are missing come back as Nothing, and VB's = treats Nothing as
             ' equal to "", so both cases fall back to the built-in name.
