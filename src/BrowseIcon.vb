@@ -5,11 +5,11 @@ Public Class BrowseIcon
             IL.Images.Clear()
             LV.Items.Clear()
             If existicon(TB.Text) Then
-                Dim i As Integer, reI As IntPtr
+                Dim i As Integer, handle As IntPtr
                 ' Extracts one large icon per pass until none comes back at index i. Each image is
                 ' keyed by its index as text, so the list was cleared first.
-                While EI(TB.Text, i, reI, 0, 1) > 0
-                    IL.Images.Add(i, Icon.FromHandle(CType(reI, IntPtr)))
+                While ExtractIconEx(TB.Text, i, handle, 0, 1) > 0
+                    IL.Images.Add(i, Icon.FromHandle(handle))
                     LV.Items.Add(i).ImageKey = i
                     i = i + 1
                 End While

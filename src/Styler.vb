@@ -66,8 +66,8 @@ Public Class Styler
         Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
         Dim index As Integer, handle As IntPtr
         If reg Is Nothing Then
-            ' Enumeration stops at the first index for which EI returns 0 or less.
-            While EI("Shell32.dll", index, handle, 0, 1) > 0
+            ' Enumeration stops at the first index for which ExtractIconEx returns 0 or less.
+            While ExtractIconEx("Shell32.dll", index, handle, 0, 1) > 0
                 ILshell1.Images.Add(index, Icon.FromHandle(handle))
                 LVshell1.Items.Add(index).ImageKey = index
                 LVshell2.Items.Add(index).SubItems.Add("")
@@ -75,7 +75,7 @@ Public Class Styler
             End While
         Else
             Dim i As ListViewItem, s As String
-            While EI("Shell32.dll", index, handle, 0, 1) > 0
+            While ExtractIconEx("Shell32.dll", index, handle, 0, 1) > 0
                 ILshell1.Images.Add(index, Icon.FromHandle(handle))
                 LVshell1.Items.Add(index).ImageKey = index
                 s = reg.GetValue(index, "")

@@ -26,7 +26,7 @@ Module MD
             File = path
             IconIndex = 0
         End If
-        EI(File, IconIndex, iconHandle, 0, 1)
+        ExtractIconEx(File, IconIndex, iconHandle, 0, 1)
         If iconHandle <> IntPtr.Zero Then
             Return Icon.FromHandle(iconHandle)
         Else
@@ -249,7 +249,7 @@ Module MD
     ''' <param name="phiconSmall">Pointer to an array of icon handles that receives handles to the small icons extracted from the file. If this member is NULL, no small icons are extracted from the file.</param>
     ''' <param name="nicons">Number of icons to be extracted from the file.</param>
     ''' <returns>If the file is not an executable (.exe or .dll) file, the return value is one. If the file is an executable file, the return value is the number of icons extracted. If an error occurs, the return value is GDI_ERROR  (0xFFFFFFFF). Possible errors include the file not being found or not containing icon resources.</returns>
-    Public Declare Ansi Function EI Lib "shell32.dll" Alias "ExtractIconEx" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nicons As Integer) As Integer
+    Public Declare Ansi Function ExtractIconEx Lib "shell32.dll" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nicons As Integer) As Integer
 #End Region
 
 #Region "SendMessage"
