@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 Public Class Styler
     Dim read As StreamReader, write As StreamWriter
     Dim clsid As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Classes\CLSID\"
-    Dim help As String = "Để thấy được sự thay đổi biểu tượng ổ đĩa , bạn cần Start services 'Shell Hardware Detection'" + xd + "Nếu Icon không hiện đúng , bạn cần Rebuild Icon Cache"
+    Dim help As String = "Để thấy được sự thay đổi biểu tượng ổ đĩa , bạn cần Start services 'Shell Hardware Detection'" + vbCrLf + "Nếu Icon không hiện đúng , bạn cần Rebuild Icon Cache"
     Dim listshellicon As New List(Of String)
     Dim listrecyclebin As New List(Of String)
     Dim listkey As New List(Of RegistryKey)
@@ -105,9 +105,9 @@ ngulac:
             ' text.
             Dim list As Object() = {TPfolder, GBicon, GBtip, GBbg, GBcolor, Butchangecolor, TPsystem, LLbreseticon, LLbrbic, Lbsysicon, Lbshell1, Lbshell2, Lbshell3}
             For Each i In list
-                i.text = read.ReadLine.Replace("{ENTER}", xd)
+                i.text = read.ReadLine.Replace("{ENTER}", vbCrLf)
             Next
-            help = read.ReadLine.Replace("{ENTER}", xd)
+            help = read.ReadLine.Replace("{ENTER}", vbCrLf)
             read.Close()
             ' Fixed positions in the general word table; e.g. t(12) labels every browse button and
             ' t(13) every OK button.

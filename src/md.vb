@@ -10,7 +10,7 @@ Module MD
     ''' The Windows folder, e.g. C:\Windows, the parent of the system folder.
     ''' </summary>
     Public windir As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
-    Public xd As String = vbCrLf, language As String
+    Public language As String
 
     ''' <summary>
     ''' Accepts "file" or "file,index", split at the first comma. Falls back to dficon when no icon
