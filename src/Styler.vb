@@ -18,7 +18,7 @@ Public Class Styler
     ''' Position i is the Shell Icons value name and the default shell32.dll index for LV2 item i.
     ''' Its order and count (8) must match LV2's designer items and the loop in loadlv2.
     ''' </summary>
-    Dim int As Integer() = {34, 28, 29, 36, 3, 4, 0, 2}
+    Dim shelliconint As Integer() = {34, 28, 29, 36, 3, 4, 0, 2}
     ''' <summary>
     ''' loadlist must run before loadlv1, which reads l. Each loader has its own Try so one failure
     ''' does not stop the others.
@@ -98,7 +98,7 @@ Public Class Styler
     Public Sub loadlanguage()
         Dim read As StringReader
         read = New StringReader(IO.File.ReadAllText(My.Application.Info.DirectoryPath + "\Language\" + language + ".txt"))
-ngulac:
+nextline:
         If read.ReadLine().ToUpper = "[STYLER]" Then
             read.ReadLine()
             ' Order must match the line order in the language file: these 13 lines, then the help
@@ -129,7 +129,7 @@ ngulac:
             Lbsysname.Text = t(0)
             LLbshelldf.Text = LLbreseticon.Text
         Else
-            GoTo ngulac
+            GoTo nextline
         End If
     End Sub
     Private Sub loadil()
@@ -257,17 +257,17 @@ ngulac:
     End Sub
 #Region "Loadlv1"
     Private Sub loadlv1()
-        Dim classesroot As RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("CLSID", True)
+        Dim clsidkey As RegistryKey = Registry.ClassesRoot.OpenSubKey("CLSID", True)
         For Each i In l(1)
             ILlarge.Images.Add(i, geticon(i))
         Next
-        Dim ico, string1 As String, index As Integer
+        Dim ico, sysname As String, index As Integer
         For Each i In l(0)
             ' A CLSID absent from HKCR makes OpenSubKey return Nothing; the name is then Nothing too.
-            string1 = classesroot.OpenSubKey(i)?.GetValue("")
+            sysname = clsidkey.OpenSubKey(i)?.GetValue("")
             ' Registry values that are missing come back as Nothing, and VB's = treats Nothing as
             ' equal to "", so both cases fall back to the built-in name.
-            If string1 = "" Then string1 = l(2)(index)
+            If sysname = "" Then sysname = l(2)(index)
             ico = getvalue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\CLSID\" + i + "\DefaultIcon", "", "")
             If ico = "" Then
                 ico = getvalue("HKEY_CLASSES_ROOT\CLSID\" + i + "\DefaultIcon", "", "")
@@ -276,9 +276,9 @@ ngulac:
             'Add icon to list
             ILlarge.Images.Add(ico, geticon(ico))
             'Add item to lv1 and connect item to icon
-            LV1.Items.Add(string1).ImageKey = ico
+            LV1.Items.Add(sysname).ImageKey = ico
             'add listkey
-            listkey.Add(classesroot.CreateSubKey(i + "\DefaultIcon"))
+            listkey.Add(clsidkey.CreateSubKey(i + "\DefaultIcon"))
             l(3).Add(ico)
             index += 1
         Next
@@ -287,16 +287,16 @@ ngulac:
 #Region "Loadlv2"
     ''' <summary>
     ''' Opens Shell Icons, creating the key when it is absent, as it is on a fresh Windows. Example:
-    ''' int(2)=29 with no value set gives "shell32.dll,29".
+    ''' shelliconint(2)=29 with no value set gives "shell32.dll,29".
     ''' </summary>
     Private Sub loadlv2()
         Dim s As String
         Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
         Dim i As Integer = 0
         Do
-            ILlarge.Images.Add("shell32.dll," + CStr(int(i)), geticon("shell32.dll," + CStr(int(i))))
-            s = reg.GetValue(int(i), "")
-            If s = "" Then s = "shell32.dll," + CStr(int(i))
+            ILlarge.Images.Add("shell32.dll," + CStr(shelliconint(i)), geticon("shell32.dll," + CStr(shelliconint(i))))
+            s = reg.GetValue(shelliconint(i), "")
+            If s = "" Then s = "shell32.dll," + CStr(shelliconint(i))
             ILlarge.Images.Add(s, geticon(s))
             LV2.Items(i).ImageKey = s
             listshellicon.Add(s)
@@ -389,7 +389,7 @@ ngulac:
         If BrowseIcon.filename <> "" Then TBsysicon.Text = BrowseIcon.filename
     End Sub
     Private Sub Butsysiconok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butsysiconok.Click
-        Dim classesroot As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\CLSID")
+        Dim userclsid As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\CLSID")
         If TBsysicon.Text = "" Then
             If TC2.SelectedIndex = 0 Then
                 ' if tab1
@@ -401,15 +401,15 @@ ngulac:
                     listkey(index).SetValue("", l(1)(index))
                     l(3)(index) = l(1)(index)
                     TBsysicon.Text = l(1)(index)
-                    classesroot.DeleteSubKey(l(0)(index) + "\DefaultIcon", False)
+                    userclsid.DeleteSubKey(l(0)(index) + "\DefaultIcon", False)
                 End If
             Else
                 If LV2.SelectedItems.Count > 0 Then
                     Dim index As Integer = LV2.SelectedItems(0).Index
                     Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
-                    reg.DeleteValue(int(index), False)
+                    reg.DeleteValue(shelliconint(index), False)
                     reg.Close()
-                    TBsysicon.Text = "shell32.dll," + CStr(int(index))
+                    TBsysicon.Text = "shell32.dll," + CStr(shelliconint(index))
                     listshellicon(index) = TBsysicon.Text
                     LV2.SelectedItems(0).ImageKey = TBsysicon.Text
                 End If
@@ -434,26 +434,26 @@ ngulac:
                     LV1.SelectedItems(0).ImageKey = TBsysicon.Text
                     l(3)(index) = TBsysicon.Text
                     ' A custom icon goes only to the per-user HKCU override; HKCR keeps its value.
-                    classesroot.CreateSubKey(l(0)(index) + "\DefaultIcon").SetValue("", TBsysicon.Text)
+                    userclsid.CreateSubKey(l(0)(index) + "\DefaultIcon").SetValue("", TBsysicon.Text)
                 End If
             Else
                 If LV2.SelectedItems.Count > 0 Then
                     Dim index As Integer = LV2.SelectedItems(0).Index
                     Dim reg As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Icons")
-                    reg.SetValue(int(index), TBsysicon.Text)
+                    reg.SetValue(shelliconint(index), TBsysicon.Text)
                     reg.Close()
                     LV2.SelectedItems(0).ImageKey = TBsysicon.Text
                     listshellicon(index) = TBsysicon.Text
                 End If
                 If LV3.SelectedItems.Count > 0 Then
                     Dim index As Integer = LV3.SelectedItems(0).Index
-                    classesroot.CreateSubKey("{645FF040-5081-101B-9F08-00AA002F954E}\DefaultIcon").SetValue(recyclebinname(index), TBsysicon.Text)
+                    userclsid.CreateSubKey("{645FF040-5081-101B-9F08-00AA002F954E}\DefaultIcon").SetValue(recyclebinname(index), TBsysicon.Text)
                     LV3.SelectedItems(0).ImageKey = TBsysicon.Text
                     listrecyclebin(index) = TBsysicon.Text
                 End If
             End If
         End If
-        classesroot.Close()
+        userclsid.Close()
     End Sub
     Private Sub LV1_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles LV1.ItemSelectionChanged
         TBsysicon.Text = l(3)(e.ItemIndex)
@@ -480,7 +480,7 @@ ngulac:
     ''' default".
     ''' </summary>
     Private Sub LLbreseticon_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLbreseticon.LinkClicked
-        Dim lviShellSelectedTabPage As Integer = TC2.SelectedIndex
+        Dim selectedtab As Integer = TC2.SelectedIndex
         TC2.SelectedIndex = 0
         Dim lvi As ListViewItem, lvi2 As ListViewItem, lvi3 As ListViewItem
         For Each lvi In LV1.Items
@@ -499,7 +499,7 @@ ngulac:
             TBsysicon.Clear()
             Butsysiconok_Click(Nothing, Nothing)
         Next
-        TC2.SelectedIndex = lviShellSelectedTabPage
+        TC2.SelectedIndex = selectedtab
     End Sub
     Private Sub Butchangecolor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butchangecolor.Click
         ClD.ShowDialog()
@@ -513,39 +513,39 @@ ngulac:
         ' registry.
         If path.Length = 3 Then changedriveicon(path.Substring(0, 1), TBicon.Text)
 
-        Dim wenhoai(11) As String
-        wenhoai(0) = "[.ShellClassInfo]"
-        wenhoai(1) = "IconFile="
-        wenhoai(2) = "IconIndex="
+        Dim lines(11) As String
+        lines(0) = "[.ShellClassInfo]"
+        lines(1) = "IconFile="
+        lines(2) = "IconIndex="
         Dim t As String = TBicon.Text
         If t <> "" Then
             ' Splits at the last comma: "C:\a.dll,5" gives IconFile=C:\a.dll and IconIndex=5. With
             ' no comma, the whole text goes to IconFile and IconIndex stays empty.
             Dim i As Integer = t.LastIndexOf(",")
             If i > 0 Then
-                wenhoai(1) += t.Remove(i)
-                wenhoai(2) += t.Substring(i + 1)
+                lines(1) += t.Remove(i)
+                lines(2) += t.Substring(i + 1)
             Else
-                wenhoai(1) += t
+                lines(1) += t
             End If
         End If
 
-        wenhoai(3) = "Infotip=" + TBtip.Text
-        wenhoai(4) = "ConfirmFileOp=0"
-        wenhoai(5) = "[{BE098140-A513-11D0-A3A4-00C04FD706EC}]"
-        wenhoai(6) = "ICONAREA_IMAGE="
+        lines(3) = "Infotip=" + TBtip.Text
+        lines(4) = "ConfirmFileOp=0"
+        lines(5) = "[{BE098140-A513-11D0-A3A4-00C04FD706EC}]"
+        lines(6) = "ICONAREA_IMAGE="
         ' String > "" is true for any non-empty text.
-        If TBbg.Text > "" Then wenhoai(6) += TBbg.Text
-        wenhoai(7) = "IconArea_Text=" + tohex(PBcolor.BackColor)
-        wenhoai(8) = "Attributes=1"
-        wenhoai(9) = "[ExtShellFolderViews]"
-        wenhoai(10) = "{BE098140-A513-11D0-A3A4-00C04FD706EC}={BE098140-A513-11D0-A3A4-00C04FD706EC}"
-        wenhoai(11) = "{5984FFE0-28D4-11CF-AE66-08002B2E1262}={5984FFE0-28D4-11CF-AE66-08002B2E1262}"
+        If TBbg.Text > "" Then lines(6) += TBbg.Text
+        lines(7) = "IconArea_Text=" + tohex(PBcolor.BackColor)
+        lines(8) = "Attributes=1"
+        lines(9) = "[ExtShellFolderViews]"
+        lines(10) = "{BE098140-A513-11D0-A3A4-00C04FD706EC}={BE098140-A513-11D0-A3A4-00C04FD706EC}"
+        lines(11) = "{5984FFE0-28D4-11CF-AE66-08002B2E1262}={5984FFE0-28D4-11CF-AE66-08002B2E1262}"
         filedesktop = ET.SelectedItem.Path + "\desktop.ini"
         ' An existing desktop.ini is normally hidden, and .NET cannot overwrite a hidden file in
         ' place, so it is deleted before being rewritten.
         If File.Exists(filedesktop) Then File.Delete(filedesktop)
-        File.WriteAllLines(filedesktop, wenhoai, System.Text.Encoding.Unicode)
+        File.WriteAllLines(filedesktop, lines, System.Text.Encoding.Unicode)
         File.SetAttributes(filedesktop, FileAttributes.Hidden)
         Try
             ' Explorer only reads desktop.ini in a folder marked read-only or system. System is
