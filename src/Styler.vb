@@ -565,7 +565,7 @@ nextline:
         detect(path)
     End Sub
     Private Sub LLbrbic_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLbrbic.LinkClicked
-        rebuidIcon()
+        rebuildIcon()
     End Sub
     Private Sub Buthelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buthelp.Click
         MessageBox.Show(help, "", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -574,7 +574,7 @@ nextline:
     ''' The current name is kept under "-LocalizedString" before being overwritten, so Butsysnamert
     ''' can restore it.
     ''' </summary>
-    Private Sub Butsysname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butsysnameok.Click
+    Private Sub Butsysnameok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butsysnameok.Click
         If LV1.SelectedItems.Count > 0 Then
             renamevalue(clsid + l(0)(LV1.SelectedItems(0).Index), "LocalizedString", "-LocalizedString")
             Registry.SetValue(clsid + l(0)(LV1.SelectedItems(0).Index), "LocalizedString", TBsysname.Text)

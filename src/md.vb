@@ -59,11 +59,9 @@ Module MD
         End While
         file.ReadLine()
         Dim line As String
-        Dim dem As Integer
         Do
             line = file.ReadLine
             result.Add(line.Substring(3))
-            dem = dem + 1
         Loop While line <> "END"
         file.Close()
         Return result.ToArray
@@ -134,7 +132,7 @@ Module MD
     ''' Raising the icon size by one and then restoring it, with a broadcast after each, makes the
     ''' shell reload its icons. The setting is left as it was found.
     ''' </summary>
-    Public Sub rebuidIcon()
+    Public Sub rebuildIcon()
         Dim rg As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics", True)
         Dim x As String = rg.GetValue("Shell Icon Size")
         Dim i As Integer = 0
@@ -223,11 +221,11 @@ Module MD
     ''' Only the part before the last comma is checked, so an icon index is ignored.
     ''' </summary>
     Public Function existicon(ByVal icon As String) As Boolean
-        Dim dem As Integer = icon.LastIndexOf(",")
-        If dem < 0 Then
+        Dim comma As Integer = icon.LastIndexOf(",")
+        If comma < 0 Then
             Return File.Exists(icon)
         Else
-            Return File.Exists(icon.Substring(0, dem))
+            Return File.Exists(icon.Substring(0, comma))
         End If
     End Function
 
@@ -262,7 +260,7 @@ Module MD
 #End Region
 
     <DllImport("kernel32.dll", EntryPoint:="SetProcessWorkingSetSize", CharSet:=CharSet.Auto, SetLastError:=True)> _
-    Private Function SetProcessWorkingSetSize(ByVal ByValprocHandle As IntPtr, ByVal min As Integer, ByVal max As Integer) As Boolean
+    Private Function SetProcessWorkingSetSize(ByVal procHandle As IntPtr, ByVal min As Integer, ByVal max As Integer) As Boolean
     End Function
 
 End Module
