@@ -152,7 +152,7 @@ nextline:
         For i = 0 To 3
             l(i) = New List(Of String)
         Next
-        'Must the same length
+        ' All lists must stay the same length
         l(0).Add("{0DF44EAA-FF21-4412-828E-260A8728E7F1}")
         l(1).Add("shell32.dll,-40")
         l(2).Add("Taskbar and Start Menu")
@@ -605,7 +605,7 @@ nextline:
         PBicon.Image = Nothing
         Dim desktopini As String = dir + "\desktop.ini"
         If dir.Length = 3 Then
-            'if the path is the driver
+            'if the path is a drive root
             TBicon.Text = Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\DriveIcons\" + dir.Substring(0, 1) + "\DefaultIcon", "", "")
             If TBicon.Text <> "" Then PBicon.Image = geticon(TBicon.Text).ToBitmap
         Else
